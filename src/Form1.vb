@@ -286,7 +286,7 @@ Public Class Form1
             ' pdfmarks file from the startup folder is passed after the input PDF.
             cmdline = "-q -dNOPAUSE -dBATCH -sDEVICE=pdfwrite " & selectedpaper & " " & selecteddpi300 & " -dPDFFitPage " & outputfile & " " & """" & fname & """" & " " & strRndps
 
-            Dim ghostInfo As New ProcessStartInfo(strdos & "\gswin32c.exe", cmdline)
+            Dim ghostInfo As New ProcessStartInfo(Path.GetFullPath(strdos & "\gswin32c.exe"), cmdline)
             ghostInfo.WorkingDirectory = strdos
             ghostInfo.UseShellExecute = False
             ghostInfo.CreateNoWindow = True
@@ -581,7 +581,10 @@ ProcessEnd:
     End Sub
 
     Private Sub PDFSimpleScalerHelpToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PDFSimpleScalerHelpToolStripMenuItem.Click
-
+        MessageBox.Show("1. Add PDF files with 'Add File(s)' or drag and drop them onto the list." & vbCrLf & _
+            "2. Choose the output DPI and a paper size, or enter a custom width and height in inches." & vbCrLf & _
+            "3. Press Start. Each file is written as <name>_Resized.pdf in a Resized folder beside it." & vbCrLf & vbCrLf & _
+            "Stop ends a run. View Highlighted opens the highlighted file.", "PDF Simple Scaler Help", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     Private Sub NumericUpDown1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown1.ValueChanged
