@@ -4,20 +4,18 @@ Imports System.Runtime.InteropServices
 
 Public Module Helpers
 
-    ' The test host's command line would make Application.StartupPath the host's folder; the program's
-    ' own start has the folder of PDFSimpleScaler.exe, where pdfmarks and the stand-ins stand.
-    <DllImport("__Internal")>
-    Private Function mono_runtime_set_main_args(ByVal argc As Integer, ByVal argv As String()) As Integer
-    End Function
-
     Public ReadOnly StartupFolder As String = Path.GetDirectoryName(GetType(Form1).Assembly.Location)
 
-    ''' <summary>Shows the main window as the program's start does, through My.Forms.Form1.</summary>
-    Public Function StartProgram() As Form1
-        mono_runtime_set_main_args(1, {Path.Combine(StartupFolder, "PDFSimpleScaler.exe")})
-        Dim form As Form1 = Global.PDFSimpleScaler.My.MyProject.Forms.Form1
-        form.Show()
-        Return form
+    Public Const Ghostscript As String = "/gs/gs9.02/bin/gswin32c.exe"
+
+    Public Sub InstallGhostscript()
+        If Not IO.File.Exists(Ghostscript) Then Process.Start(Path.Combine(StartupFolder, "gs902w32.exe")).WaitForExit()
+    End Sub
+
+    Public Function NewFolder() As String
+        Dim folder = Path.Combine(Path.GetTempPath, Path.GetRandomFileName)
+        Directory.CreateDirectory(folder)
+        Return folder
     End Function
 
     ''' <summary>Writes a one-page PDF of the given size in points.</summary>
@@ -32,7 +30,6 @@ Public Module Helpers
         Next
         Dim start = pdf.Length
         pdf.Append(xref).Append("trailer<</Size 4/Root 1 0 R>>" & vbLf & "startxref" & vbLf & start & vbLf & "%%EOF" & vbLf)
-        Directory.CreateDirectory(folder)
         Dim file = Path.Combine(folder, name)
         IO.File.WriteAllText(file, pdf.ToString)
         Return file
@@ -43,19 +40,34 @@ Public Module Helpers
         control.GetType.GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {e})
     End Sub
 
-    Public Const Ghostscript As String = "/gs/gs9.02/bin/gswin32c.exe"
+End Module
 
-    Public Sub InstallGhostscript()
-        If Not IO.File.Exists(Ghostscript) Then Process.Start(Path.Combine(StartupFolder, "gs902w32.exe")).WaitForExit()
-    End Sub
+''' <summary>
+''' Each test has the main window as the program's start shows it, through My.Forms.Form1; it is
+''' closed after the test.
+''' </summary>
+Public MustInherit Class ProgramTest
+    Implements IDisposable
 
-    Public Function NewFolder() As String
-        Dim folder = Path.Combine(Path.GetTempPath, Path.GetRandomFileName)
-        Directory.CreateDirectory(folder)
-        Return folder
+    ' The test host's command line would make Application.StartupPath the host's folder; the program's
+    ' own start has the folder of PDFSimpleScaler.exe, where pdfmarks and the stand-ins stand.
+    <DllImport("__Internal")>
+    Private Shared Function mono_runtime_set_main_args(ByVal argc As Integer, ByVal argv As String()) As Integer
     End Function
 
-End Module
+    Protected ReadOnly form As Form1
+
+    Public Sub New()
+        mono_runtime_set_main_args(1, {Path.Combine(StartupFolder, "PDFSimpleScaler.exe")})
+        form = Global.PDFSimpleScaler.My.MyProject.Forms.Form1
+        form.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        form.Dispose()
+    End Sub
+
+End Class
 
 ''' <summary>
 ''' Acts as the user at the program's modal dialogs: each time one opens, notes its caption and

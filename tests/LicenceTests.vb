@@ -1,6 +1,7 @@
 Imports System.IO
 
 Public Class LicenceTests
+    Inherits ProgramTest
 
     <Fact>
     Public Sub DkBuildReadsNoKeyNoTrialsAndNoActivationNumber()
@@ -15,32 +16,22 @@ Public Class LicenceTests
 
     <Fact>
     Public Sub RunDreamKeyRefusesAfterTheCancelledActivation()
-        Dim form = StartProgram()
-        Try
-            Using user As New User("OK", "OK")
-                Assert.False(dreamKey.runDreamKey())
-                Assert.Equal({"Please Activate Software", "Activation Cancelled"}, user.Captions)
-            End Using
-        Finally
-            form.Dispose()
-        End Try
+        Using user As New User("OK", "OK")
+            Assert.False(dreamKey.runDreamKey())
+            Assert.Equal({"Please Activate Software", "Activation Cancelled"}, user.Captions)
+        End Using
     End Sub
 
     <Fact>
     Public Sub StartWithoutALicenceProcessesNothing()
         InstallGhostscript()
         Dim folder = NewFolder()
-        Dim form = StartProgram()
-        Try
-            form.CheckedListBox1.Items.Add(MakePdf(folder, "a.pdf"))
-            Using user As New User("OK", "OK", "OK")
-                form.Start1.PerformClick()
-                Assert.Equal({"Please Activate Software", "Activation Cancelled", "License Error"}, user.Captions)
-            End Using
-            Assert.False(Directory.Exists(Path.Combine(folder, "Resized")))
-        Finally
-            form.Dispose()
-        End Try
+        form.CheckedListBox1.Items.Add(MakePdf(folder, "a.pdf"))
+        Using user As New User("OK", "OK", "OK")
+            form.Start1.PerformClick()
+            Assert.Equal({"Please Activate Software", "Activation Cancelled", "License Error"}, user.Captions)
+        End Using
+        Assert.False(Directory.Exists(Path.Combine(folder, "Resized")))
     End Sub
 
 End Class

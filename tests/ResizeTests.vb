@@ -2,6 +2,7 @@ Imports System.IO
 Imports System.Threading
 
 Public Class ResizeTests
+    Inherits ProgramTest
 
     Public Sub New()
         InstallGhostscript()
@@ -14,78 +15,57 @@ Public Class ResizeTests
     <Fact>
     Public Sub RunProcessWritesEveryListedFileIntoResized()
         Dim folder = NewFolder()
-        Dim form = StartProgram()
-        Try
-            form.CheckedListBox1.Items.AddRange({MakePdf(folder, "a.pdf"), MakePdf(folder, "b.pdf", 400, 100)})
-            Using user As New User("Yes", "No")
-                form.RunProcess()
-                Assert.Equal({"Continue to Process?", "Confirm Remove PDF Files"}, user.Captions)
-            End Using
-            For Each name In {"a", "b"}
-                Dim pdf = IO.File.ReadAllText(Resized(folder, name))
-                Assert.Contains("/MediaBox [0 0 612 792]", pdf)
-                Assert.Contains("/Creator(PDF Simple Scaler)", pdf)
-            Next
-            Assert.Contains("TASK COMPLETE", form.OutputTextBox1.Text)
-        Finally
-            form.Dispose()
-        End Try
+        form.CheckedListBox1.Items.AddRange({MakePdf(folder, "a.pdf"), MakePdf(folder, "b.pdf", 400, 100)})
+        Using user As New User("Yes", "No")
+            form.RunProcess()
+            Assert.Equal({"Continue to Process?", "Confirm Remove PDF Files"}, user.Captions)
+        End Using
+        For Each name In {"a", "b"}
+            Dim pdf = IO.File.ReadAllText(Resized(folder, name))
+            Assert.Contains("/MediaBox [0 0 612 792]", pdf)
+            Assert.Contains("/Creator(PDF Simple Scaler)", pdf)
+        Next
+        Assert.Contains("TASK COMPLETE", form.OutputTextBox1.Text)
     End Sub
 
     <Fact>
     Public Sub RunProcessWritesACustomSize()
         Dim folder = NewFolder()
-        Dim form = StartProgram()
-        Try
-            form.CheckedListBox1.Items.Add(MakePdf(folder, "a.pdf"))
-            form.NumericUpDown1.Value = 4
-            form.NumericUpDown2.Value = 5
-            Using user As New User("Yes", "Yes")
-                form.RunProcess()
-            End Using
-            Assert.Contains("/MediaBox [0 0 288 360]", IO.File.ReadAllText(Resized(folder, "a")))
-            Assert.Equal(0, form.CheckedListBox1.Items.Count)
-        Finally
-            form.Dispose()
-        End Try
+        form.CheckedListBox1.Items.Add(MakePdf(folder, "a.pdf"))
+        form.NumericUpDown1.Value = 4
+        form.NumericUpDown2.Value = 5
+        Using user As New User("Yes", "Yes")
+            form.RunProcess()
+        End Using
+        Assert.Contains("/MediaBox [0 0 288 360]", IO.File.ReadAllText(Resized(folder, "a")))
+        Assert.Equal(0, form.CheckedListBox1.Items.Count)
     End Sub
 
     <Fact>
     Public Sub StopEndsTheRunAndLeavesTheFilesAfterItUnprocessed()
         Dim folder = NewFolder()
-        Dim form = StartProgram()
-        Try
-            form.CheckedListBox1.Items.AddRange({MakePdf(folder, "a.pdf"), MakePdf(folder, "b.pdf"), MakePdf(folder, "c.pdf")})
-            Using user As New User("Yes", "No"), stopper As New Windows.Forms.Timer With {.Interval = 20}
-                AddHandler stopper.Tick, Sub() If form.StopButton1.Enabled Then form.StopButton1.PerformClick()
-                stopper.Start()
-                form.RunProcess()
-            End Using
-            Assert.Contains("Processes Ended", form.OutputTextBox1.Text)
-            Assert.DoesNotContain("TASK COMPLETE", form.OutputTextBox1.Text)
-            Assert.False(IO.File.Exists(Resized(folder, "c")))
-        Finally
-            form.Dispose()
-        End Try
+        form.CheckedListBox1.Items.AddRange({MakePdf(folder, "a.pdf"), MakePdf(folder, "b.pdf"), MakePdf(folder, "c.pdf")})
+        Using user As New User("Yes", "No"), stopper As New Windows.Forms.Timer With {.Interval = 20}
+            AddHandler stopper.Tick, Sub() If form.StopButton1.Enabled Then form.StopButton1.PerformClick()
+            stopper.Start()
+            form.RunProcess()
+        End Using
+        Assert.Contains("Processes Ended", form.OutputTextBox1.Text)
+        Assert.DoesNotContain("TASK COMPLETE", form.OutputTextBox1.Text)
+        Assert.False(IO.File.Exists(Resized(folder, "c")))
     End Sub
 
     <Fact>
     Public Sub StartOffersToInstallAMissingGhostscript()
         IO.File.Delete(Ghostscript)
-        Dim form = StartProgram()
-        Try
-            Using user As New User("No", "Yes")
-                form.Start1.PerformClick()
-                Assert.Contains("Process TERMINATED", form.OutputTextBox1.Text)
-                form.Start1.PerformClick()
-                Assert.Contains("GhostScript is being installed", form.OutputTextBox1.Text)
-                Assert.Equal({"Program Does Not Exsist!", "Program Does Not Exsist!"}, user.Captions)
-            End Using
-            Assert.True(SpinWait.SpinUntil(Function() IO.File.Exists(Ghostscript), 10000))
-        Finally
-            form.Dispose()
-            InstallGhostscript()
-        End Try
+        Using user As New User("No", "Yes")
+            form.Start1.PerformClick()
+            Assert.Contains("Process TERMINATED", form.OutputTextBox1.Text)
+            form.Start1.PerformClick()
+            Assert.Contains("GhostScript is being installed", form.OutputTextBox1.Text)
+            Assert.Equal({"Program Does Not Exsist!", "Program Does Not Exsist!"}, user.Captions)
+        End Using
+        Assert.True(SpinWait.SpinUntil(Function() IO.File.Exists(Ghostscript), 10000))
     End Sub
 
 End Class

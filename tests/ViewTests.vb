@@ -2,6 +2,7 @@ Imports System.IO
 Imports System.Threading
 
 Public Class ViewTests
+    Inherits ProgramTest
 
     Private Shared Function Viewers(ByVal file As String) As Process()
         Return Process.GetProcesses.Where(Function(p) CommandLine(p).Contains("mupdf") AndAlso CommandLine(p).EndsWith(vbNullChar & file & vbNullChar)).ToArray
@@ -18,19 +19,17 @@ Public Class ViewTests
     <Fact>
     Public Sub ViewHighlightedOpensTheHighlightedFileInTheViewer()
         Dim file = MakePdf(NewFolder(), "a.pdf")
-        Dim form = StartProgram()
-        Try
-            form.CheckedListBox1.Items.Add(file)
-            Using user As New User("OK")
-                form.View1.PerformClick()
-                Assert.Equal({"You Have Made An Invalid Selection"}, user.Captions)
-            End Using
-            Assert.Empty(Viewers(file))
-            form.CheckedListBox1.SelectedIndex = 0
+        form.CheckedListBox1.Items.Add(file)
+        Using user As New User("OK")
             form.View1.PerformClick()
+            Assert.Equal({"You Have Made An Invalid Selection"}, user.Captions)
+        End Using
+        Assert.Empty(Viewers(file))
+        form.CheckedListBox1.SelectedIndex = 0
+        form.View1.PerformClick()
+        Try
             Assert.True(SpinWait.SpinUntil(Function() Viewers(file).Any, 10000))
         Finally
-            form.Dispose()
             For Each viewer In Viewers(file)
                 viewer.Kill()
             Next
