@@ -4,6 +4,7 @@ Imports System.Threading
 Public Class Form1
 
     Private Property killer As Object
+    Private ghostExitCode As Integer
     Public Sub shutdown()
 
 
@@ -311,7 +312,10 @@ Public Class Form1
                 Else
                     BackgroundWorker1.CancelAsync()
 
-                    Shell("cmd.exe /ktaskkill -im cmd.exe /f& exit", AppWinStyle.Hide)
+                    ' The worker ends the running Ghostscript; wait for it so the next Start finds it free.
+                    While BackgroundWorker1.IsBusy
+                        Application.DoEvents()
+                    End While
                     ' Jumps past the completion message but still runs the cleanup below.
                     GoTo ProcessEnd
                 End If
@@ -319,7 +323,11 @@ Public Class Form1
 
             ProgressBar1.Value = 100
 
-            AppendOutputText(vbCrLf & "Completed Processing: " & fname & " at " & DateString & " - " & TimeOfDay)
+            If ghostExitCode <> 0 Then
+                AppendOutputText(vbCrLf & "Failed Processing: " & fname & " at " & DateString & " - " & TimeOfDay)
+            Else
+                AppendOutputText(vbCrLf & "Completed Processing: " & fname & " at " & DateString & " - " & TimeOfDay)
+            End If
         Next
         AppendOutputText(vbCrLf + vbCrLf + "All Files have been processed - TASK COMPLETE.")
 ProcessEnd:
@@ -341,10 +349,15 @@ ProcessEnd:
    Handles BackgroundWorker1.DoWork
 
         ' Process.Start can return Nothing, so only a started process is waited on. WaitForExit
-        ' blocks the worker thread, not the form.
+        ' blocks the worker thread, not the form; Stop ends the process. A process that did not
+        ' start or end well leaves a nonzero exit code.
+        ghostExitCode = -1
         Using ghostProcess As Process = Process.Start(DirectCast(e.Argument, ProcessStartInfo))
             If ghostProcess IsNot Nothing Then
-                ghostProcess.WaitForExit()
+                Do Until ghostProcess.WaitForExit(250)
+                    If BackgroundWorker1.CancellationPending Then ghostProcess.Kill()
+                Loop
+                ghostExitCode = ghostProcess.ExitCode
             End If
         End Using
 

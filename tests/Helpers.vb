@@ -18,18 +18,19 @@ Public Module Helpers
         Return folder
     End Function
 
-    ''' <summary>Writes a one-page PDF of the given size in points.</summary>
-    Public Function MakePdf(ByVal folder As String, ByVal name As String, Optional ByVal width As Integer = 200, Optional ByVal height As Integer = 300) As String
+    ''' <summary>Writes a one-page PDF of the given size in points, with the given drawing on its page.</summary>
+    Public Function MakePdf(ByVal folder As String, ByVal name As String, Optional ByVal width As Integer = 200, Optional ByVal height As Integer = 300, Optional ByVal drawing As String = "") As String
         Dim objects() As String = {"<</Type/Catalog/Pages 2 0 R>>", "<</Type/Pages/Kids[3 0 R]/Count 1>>",
-                                   "<</Type/Page/Parent 2 0 R/MediaBox[0 0 " & width & " " & height & "]>>"}
+                                   "<</Type/Page/Parent 2 0 R/MediaBox[0 0 " & width & " " & height & "]/Contents 4 0 R>>",
+                                   "<</Length " & drawing.Length & ">>stream" & vbLf & drawing & vbLf & "endstream"}
         Dim pdf As New Text.StringBuilder("%PDF-1.4" & vbLf)
-        Dim xref As New Text.StringBuilder("xref" & vbLf & "0 4" & vbLf & "0000000000 65535 f " & vbLf)
-        For i = 0 To 2
+        Dim xref As New Text.StringBuilder("xref" & vbLf & "0 5" & vbLf & "0000000000 65535 f " & vbLf)
+        For i = 0 To 3
             xref.Append(pdf.Length.ToString("0000000000") & " 00000 n " & vbLf)
             pdf.Append((i + 1) & " 0 obj" & objects(i) & "endobj" & vbLf)
         Next
         Dim start = pdf.Length
-        pdf.Append(xref).Append("trailer<</Size 4/Root 1 0 R>>" & vbLf & "startxref" & vbLf & start & vbLf & "%%EOF" & vbLf)
+        pdf.Append(xref).Append("trailer<</Size 5/Root 1 0 R>>" & vbLf & "startxref" & vbLf & start & vbLf & "%%EOF" & vbLf)
         Dim file = Path.Combine(folder, name)
         IO.File.WriteAllText(file, pdf.ToString)
         Return file

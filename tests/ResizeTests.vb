@@ -42,13 +42,18 @@ Public Class ResizeTests
     End Sub
 
     <Fact>
-    Public Sub StopEndsTheRunAndLeavesTheFilesAfterItUnprocessed()
+    Public Sub StopEndsTheRunningFileAndLeavesTheFilesAfterItUnprocessed()
         Dim folder = NewFolder()
-        form.CheckedListBox1.Items.AddRange({MakePdf(folder, "a.pdf"), MakePdf(folder, "b.pdf"), MakePdf(folder, "c.pdf")})
-        Using user As New User("Yes", "No"), stopper As New Windows.Forms.Timer With {.Interval = 20}
+        ' A page that takes Ghostscript about a second, so Stop comes while it runs.
+        Dim slow = MakePdf(folder, "a.pdf", drawing:=String.Concat(Enumerable.Repeat("0 0 m 100 100 l 50 0 l h f" & vbLf, 300000)))
+        form.CheckedListBox1.Items.AddRange({slow, MakePdf(folder, "b.pdf"), MakePdf(folder, "c.pdf")})
+        Using otherPrompt = Process.Start("cmd.exe", "/k sleep 30"), user As New User("Yes", "No"), stopper As New Windows.Forms.Timer With {.Interval = 20}
             AddHandler stopper.Tick, Sub() If form.StopButton1.Enabled Then form.StopButton1.PerformClick()
             stopper.Start()
             form.RunProcess()
+            Assert.False(form.BackgroundWorker1.IsBusy)
+            Assert.False(otherPrompt.HasExited)
+            otherPrompt.Kill()
         End Using
         Assert.Contains("Processes Ended", form.OutputTextBox1.Text)
         Assert.DoesNotContain("TASK COMPLETE", form.OutputTextBox1.Text)
