@@ -323,11 +323,7 @@ Public Class Form1
 
             ProgressBar1.Value = 100
 
-            If ghostExitCode <> 0 Then
-                AppendOutputText(vbCrLf & "Failed Processing: " & fname & " at " & DateString & " - " & TimeOfDay)
-            Else
-                AppendOutputText(vbCrLf & "Completed Processing: " & fname & " at " & DateString & " - " & TimeOfDay)
-            End If
+            AppendOutputText(vbCrLf & If(ghostExitCode <> 0, "Failed", "Completed") & " Processing: " & fname & " at " & DateString & " - " & TimeOfDay)
         Next
         AppendOutputText(vbCrLf + vbCrLf + "All Files have been processed - TASK COMPLETE.")
 ProcessEnd:

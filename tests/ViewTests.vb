@@ -5,7 +5,7 @@ Public Class ViewTests
     Inherits ProgramTest
 
     Private Shared Function Viewers(ByVal file As String) As Process()
-        Return Process.GetProcesses.Where(Function(p) CommandLine(p).Contains("mupdf") AndAlso CommandLine(p).EndsWith(vbNullChar & file & vbNullChar)).ToArray
+        Return (From p In Process.GetProcesses Let line = CommandLine(p) Where line.Contains("mupdf") AndAlso line.EndsWith(vbNullChar & file & vbNullChar) Select p).ToArray
     End Function
 
     Private Shared Function CommandLine(ByVal p As Process) As String
