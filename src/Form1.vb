@@ -67,8 +67,6 @@ Public Class Form1
             End If
         End If
  
-        Dim firstTime As Boolean = False
-
         StopButton1.Enabled = False
 
 
@@ -188,14 +186,10 @@ Public Class Form1
     End Sub
     Public Sub RunProcess()
      
-        Dim strwshpath As String
         Dim strdos As String
         Dim strRndps As String
-        Dim strExit As String
         Dim strGSpath As String
 
-        Dim strGs As String
-        Dim strStartDir As String
         Dim pdfsettings As String
         Dim customsmall As String
         Dim custombig As String
@@ -230,11 +224,8 @@ Public Class Form1
 
 
         Dim filename As String
-        Dim ghostargs As String
         Dim selecteddpi300 As String
         Dim cmdline As String
-        Dim shorts As String
-        Dim longes As String
         Dim selectedpaper As String
 
 
@@ -249,10 +240,8 @@ Public Class Form1
 
         End If
 
-        strwshpath = "exit"
         ' This path must match the one checked in Start1_Click.
         strdos = strGSpath & "\gs\gs9.02\bin"
-        strGs = "cd " & """" & strdos & """" & " & "
 
 
         ' Every item in the list is processed, checked or not.
@@ -261,21 +250,17 @@ Public Class Form1
 
             filename = cl.ToString
 
-            Dim fname As String
             Dim OutFilename As String
             Dim outputfile As String
             Dim pdffilepath As String
             Dim startupdirectory As String
             Dim moveto As String
-            Dim OutputDir As String
 
-            fname = filename
-            OutFilename = Path.GetFileNameWithoutExtension(fname)
-            pdffilepath = Path.GetDirectoryName(fname)
+            OutFilename = Path.GetFileNameWithoutExtension(filename)
+            pdffilepath = Path.GetDirectoryName(filename)
             ' Output goes beside the input, e.g. C:\a\b.pdf becomes C:\a\Resized\b_Resized.pdf. An
             ' existing Resized folder is reused.
             moveto = pdffilepath & "\Resized\" & OutFilename & "_Resized.pdf"
-            OutputDir = pdffilepath & "\Resized"
             My.Computer.FileSystem.CreateDirectory(pdffilepath & "\Resized")
             outputfile = "-sOutputFile=" & """" & moveto & """"
             startupdirectory = Application.StartupPath
@@ -285,7 +270,7 @@ Public Class Form1
             ' Build the Ghostscript arguments: pdfwrite device, page size as -g<width>x<height> in
             ' pixels, resolution as -r, and -dPDFFitPage to scale each page to that size. The
             ' pdfmarks file from the startup folder is passed after the input PDF.
-            cmdline = "-q -dNOPAUSE -dBATCH -sDEVICE=pdfwrite " & selectedpaper & " " & selecteddpi300 & " -dPDFFitPage " & outputfile & " " & """" & fname & """" & " " & strRndps
+            cmdline = "-q -dNOPAUSE -dBATCH -sDEVICE=pdfwrite " & selectedpaper & " " & selecteddpi300 & " -dPDFFitPage " & outputfile & " " & """" & filename & """" & " " & strRndps
 
             Dim ghostInfo As New ProcessStartInfo(Path.GetFullPath(strdos & "\gswin32c.exe"), cmdline)
             ghostInfo.WorkingDirectory = strdos
@@ -323,7 +308,7 @@ Public Class Form1
 
             ProgressBar1.Value = 100
 
-            AppendOutputText(vbCrLf & If(ghostExitCode <> 0, "Failed", "Completed") & " Processing: " & fname & " at " & DateString & " - " & TimeOfDay)
+            AppendOutputText(vbCrLf & If(ghostExitCode <> 0, "Failed", "Completed") & " Processing: " & filename & " at " & DateString & " - " & TimeOfDay)
         Next
         AppendOutputText(vbCrLf + vbCrLf + "All Files have been processed - TASK COMPLETE.")
 ProcessEnd:
