@@ -3,7 +3,7 @@ Imports System.ComponentModel
 Imports System.Threading
 Public Class Form1
 
-    Private Property killer As Object
+    Private stopRequested As Boolean
     Private ghostExitCode As Integer
     Public Sub shutdown()
 
@@ -284,10 +284,10 @@ Public Class Form1
             disableform()
 
             ' This loop runs on the UI thread. DoEvents keeps the form responsive and lets
-            ' StopButton1 set killer.
+            ' StopButton1 set stopRequested.
             While BackgroundWorker1.IsBusy
 
-                If killer = False Then
+                If stopRequested = False Then
                     ' The bar only cycles from 5 to 100 as a busy sign. It does not measure the
                     ' Ghostscript progress.
                     If ProgressBar1.Value = 100 Then ProgressBar1.Value = 5
@@ -316,7 +316,7 @@ ProcessEnd:
         enableform()
         StopButton1.Enabled = False
         ' Reset so the next run does not stop at once.
-        killer = False
+        stopRequested = False
         ProgressBar1.Value = 100
 
         If MessageBox.Show("Do you want to remove all PDF files from the list?", "Confirm Remove PDF Files", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1 _
@@ -554,7 +554,7 @@ ProcessEnd:
     End Sub
 
     Private Sub StopButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopButton1.Click
-        killer = True
+        stopRequested = True
     End Sub
 
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
