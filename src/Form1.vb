@@ -186,34 +186,33 @@ Public Class Form1
     End Sub
     Public Sub RunProcess()
      
-        Dim strdos As String
-        Dim strRndps As String
-        Dim strGSpath As String
+        Dim gsbinpath As String
+        Dim pdfmarksfile As String
+        Dim programfilespath As String
 
-        Dim pdfsettings As String
-        Dim customsmall As String
-        Dim custombig As String
+        Dim papername As String
+        Dim custom300 As String
+        Dim custom600 As String
         Dim selecteddpi As String
 
-        strGSpath = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
+        programfilespath = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
 
         ' Custom size is inches times DPI, e.g. 8.5 x 11 at 300 gives 2550 x 3300. The up-downs
         ' step by 0.25 and go up to 300, so 600 DPI can reach 180000 pixels per side. A value of 0
         ' gives a zero in the -g argument.
-        Dim bigwidth As String = NumericUpDown1.Text * 300
-        Dim bigheight As String = NumericUpDown2.Text * 300
-        Dim bigwidth600 As String = NumericUpDown1.Text * 600
-        Dim bigheight600 As String = NumericUpDown2.Text * 600
+        Dim width300 As String = NumericUpDown1.Text * 300
+        Dim height300 As String = NumericUpDown2.Text * 300
+        Dim width600 As String = NumericUpDown1.Text * 600
+        Dim height600 As String = NumericUpDown2.Text * 600
 
-        customsmall = "-g" & bigwidth & "x" & bigheight
-        custombig = "-g" & bigwidth600 & "x" & bigheight600
+        custom300 = "-g" & width300 & "x" & height300
+        custom600 = "-g" & width600 & "x" & height600
         selecteddpi = DPIBox1.Text
-        pdfsettings = PaperSize1.Text
+        papername = PaperSize1.Text
 
-        ' confirm is True when the user pressed No.
-        Dim confirm As Boolean = MessageBox.Show("You are about to Resize the selected PDF(s)" & vbCrLf & "at " & selecteddpi & " Using papersize " & pdfsettings & vbCrLf & "To Continue Press 'YES'", "Continue to Process?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1 _
+        Dim cancelled As Boolean = MessageBox.Show("You are about to Resize the selected PDF(s)" & vbCrLf & "at " & selecteddpi & " Using papersize " & papername & vbCrLf & "To Continue Press 'YES'", "Continue to Process?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1 _
             , MessageBoxOptions.ServiceNotification) = DialogResult.No
-        If confirm Then Exit Sub
+        If cancelled Then Exit Sub
         
 
         ProgressBar1.Value = 0
@@ -224,24 +223,24 @@ Public Class Form1
 
 
         Dim filename As String
-        Dim selecteddpi300 As String
+        Dim selectedresolution As String
         Dim cmdline As String
         Dim selectedpaper As String
 
 
-        selecteddpi300 = DPIBox1.SelectedValue
+        selectedresolution = DPIBox1.SelectedValue
         selectedpaper = PaperSize1.SelectedValue
         ' "cust300" and "cust600" are list keys only, not Ghostscript arguments, so they must be
         ' swapped for the computed -g string here.
         If PaperSize1.SelectedValue = "cust300" Then
-            selectedpaper = customsmall
+            selectedpaper = custom300
         ElseIf PaperSize1.SelectedValue = "cust600" Then
-            selectedpaper = custombig
+            selectedpaper = custom600
 
         End If
 
         ' This path must match the one checked in Start1_Click.
-        strdos = strGSpath & "\gs\gs9.02\bin"
+        gsbinpath = programfilespath & "\gs\gs9.02\bin"
 
 
         ' Every item in the list is processed, checked or not.
@@ -254,26 +253,26 @@ Public Class Form1
             Dim outputfile As String
             Dim pdffilepath As String
             Dim startupdirectory As String
-            Dim moveto As String
+            Dim outputpath As String
 
             OutFilename = Path.GetFileNameWithoutExtension(filename)
             pdffilepath = Path.GetDirectoryName(filename)
             ' Output goes beside the input, e.g. C:\a\b.pdf becomes C:\a\Resized\b_Resized.pdf. An
             ' existing Resized folder is reused.
-            moveto = pdffilepath & "\Resized\" & OutFilename & "_Resized.pdf"
+            outputpath = pdffilepath & "\Resized\" & OutFilename & "_Resized.pdf"
             My.Computer.FileSystem.CreateDirectory(pdffilepath & "\Resized")
-            outputfile = "-sOutputFile=" & """" & moveto & """"
+            outputfile = "-sOutputFile=" & """" & outputpath & """"
             startupdirectory = Application.StartupPath
 
-            strRndps = """" & startupdirectory & "\pdfmarks" & """"
+            pdfmarksfile = """" & startupdirectory & "\pdfmarks" & """"
 
             ' Build the Ghostscript arguments: pdfwrite device, page size as -g<width>x<height> in
             ' pixels, resolution as -r, and -dPDFFitPage to scale each page to that size. The
             ' pdfmarks file from the startup folder is passed after the input PDF.
-            cmdline = "-q -dNOPAUSE -dBATCH -sDEVICE=pdfwrite " & selectedpaper & " " & selecteddpi300 & " -dPDFFitPage " & outputfile & " " & """" & filename & """" & " " & strRndps
+            cmdline = "-q -dNOPAUSE -dBATCH -sDEVICE=pdfwrite " & selectedpaper & " " & selectedresolution & " -dPDFFitPage " & outputfile & " " & """" & filename & """" & " " & pdfmarksfile
 
-            Dim ghostInfo As New ProcessStartInfo(Path.GetFullPath(strdos & "\gswin32c.exe"), cmdline)
-            ghostInfo.WorkingDirectory = strdos
+            Dim ghostInfo As New ProcessStartInfo(Path.GetFullPath(gsbinpath & "\gswin32c.exe"), cmdline)
+            ghostInfo.WorkingDirectory = gsbinpath
             ghostInfo.UseShellExecute = False
             ghostInfo.CreateNoWindow = True
 
@@ -471,10 +470,10 @@ ProcessEnd:
 
     Private Sub Start1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Start1.Click
 
-        Dim strGSpath As String
-        strGSpath = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
+        Dim programfilespath As String
+        programfilespath = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
         ' Same fixed Ghostscript path that RunProcess uses.
-        If My.Computer.FileSystem.FileExists(strGSpath & "\gs\gs9.02\bin\gswin32c.exe") Then
+        If My.Computer.FileSystem.FileExists(programfilespath & "\gs\gs9.02\bin\gswin32c.exe") Then
         Else
 
             Dim result As DialogResult = MessageBox.Show("GhostScript does not exsist! Would you like to install it now?", "Program Does Not Exsist!", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1 _
@@ -529,18 +528,18 @@ ProcessEnd:
 
         If CheckedListBox1.SelectedIndex >= 0 Then
             Dim viewfile As String
-            Dim strwshpath As String
-            Dim strdos As String
+            Dim startupdirectory As String
+            Dim viewerpath As String
 
-            Dim shortfiles As String
+            Dim viewerargs As String
             
-            strwshpath = Application.StartupPath
-            strdos = strwshpath & "\SumatraPDF.exe"
+            startupdirectory = Application.StartupPath
+            viewerpath = startupdirectory & "\SumatraPDF.exe"
             viewfile = CheckedListBox1.SelectedItem.ToString
 
             ' The selected file is opened in SumatraPDF from the startup folder with -restrict.
-            shortfiles = "  -restrict " & """" & viewfile & """"
-            Shell(strdos & shortfiles, AppWinStyle.NormalFocus)
+            viewerargs = "  -restrict " & """" & viewfile & """"
+            Shell(viewerpath & viewerargs, AppWinStyle.NormalFocus)
 
         Else
             MessageBox.Show("You must Hightlight a file to view it." & vbCrLf & "Please select a file from the list and Try Again.", "You Have Made An Invalid Selection",
